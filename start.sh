@@ -12,6 +12,9 @@ if ! dpkg -s $packages >/dev/null 2>&1; then
     DEBIAN_FRONTEND=noninteractive apt-get install -y -qq --no-install-recommends $packages >/dev/null
 fi
 
+mkdir -p src/Scripts/lib
+cp -L /usr/share/javascript/jquery/jquery.min.js /usr/share/javascript/jquery-ui/jquery-ui.min.js src/Scripts/lib/
+cp -rL /usr/share/javascript/jquery-ui-themes/base/. src/Scripts/lib/theme
 dotnet build src/App.vbproj -nologo -v q
 dotnet build stubs/Stubs.vbproj -nologo -v q
 

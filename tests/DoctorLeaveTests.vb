@@ -36,6 +36,13 @@ Public Class DoctorLeaveTests
     End Sub
 
     <Fact>
+    Public Sub DoctorSearchOffersTheHospitalsDoctorsWhoseNamesHoldTheText()
+        Dim answer As String = _site.Get("OP/DoctorSearch.ashx?term=a").Content.ReadAsStringAsync().Result
+
+        Assert.Equal("[{""label"":""Anita Rao"",""value"":""D001""},{""label"":""Bala Krishnan"",""value"":""D002""},{""label"":""Chitra Menon"",""value"":""D003""}]", answer)
+    End Sub
+
+    <Fact>
     Public Sub ShowSessionListsEverySessionOfEachDayTicked()
         _site.ShowSession("Anita Rao", "D001", "10/03/2027", "11/03/2027")
 

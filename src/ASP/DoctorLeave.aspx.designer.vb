@@ -881,7 +881,11 @@ Namespace ASP
         End Sub
 
         Private Sub __Render__control1(ByVal writer As HtmlTextWriter, ByVal parameterContainer As Control)
-            writer.Write(vbCrLf & vbCrLf & "<!DOCTYPE html>" & vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf & "<head id=""Head1"">" & vbCrLf & "    <link href=""../css/style.css"" rel=""stylesheet"" type=""text/css"" />" & vbCrLf & "    <link href=""../Content/Appointment.css"" rel=""stylesheet"" />" & vbCrLf & "    ")
+            writer.Write(vbCrLf & vbCrLf & "<!DOCTYPE html>" & vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf & "<head id=""Head1"">" & vbCrLf & "    <link href=""../css/style.css"" rel=""stylesheet"" type=""text/css"" />" & vbCrLf & "    <link href=""../Content/Appointment.css"" rel=""stylesheet"" />" & vbCrLf &
+                "    <link href=""../Scripts/lib/theme/jquery-ui.min.css"" rel=""stylesheet"" type=""text/css"" />" & vbCrLf &
+                "    <script src=""../Scripts/lib/jquery.min.js"" type=""text/javascript""></script>" & vbCrLf &
+                "    <script src=""../Scripts/lib/jquery-ui.min.js"" type=""text/javascript""></script>" & vbCrLf &
+                "    <script src=""../Scripts/DoctorLeave.js"" type=""text/javascript""></script>" & vbCrLf & "    ")
             writer.Write(Me.Request("Module"))
             writer.Write(vbCrLf & "</head>" & vbCrLf & "<body class=""bodyclass"">" & vbCrLf & "    ")
             parameterContainer.Controls(0).RenderControl(writer)

@@ -6,6 +6,10 @@
 <head id="Head1">
     <link href="../css/style.css" rel="stylesheet" type="text/css" />
     <link href="../Content/Appointment.css" rel="stylesheet" />
+    <link href="../Scripts/lib/theme/jquery-ui.min.css" rel="stylesheet" type="text/css" />
+    <script src="../Scripts/lib/jquery.min.js" type="text/javascript"></script>
+    <script src="../Scripts/lib/jquery-ui.min.js" type="text/javascript"></script>
+    <script src="../Scripts/DoctorLeave.js" type="text/javascript"></script>
     <%= Request("Module") %>
 </head>
 <body class="bodyclass">
