@@ -4,7 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 root=$PWD
-packages="mono-fastcgi-server4 libmono-system-web-extensions4.0-cil libmono-system-data-datasetextensions4.0-cil
+packages="curl mono-fastcgi-server4 libmono-system-web-extensions4.0-cil libmono-system-data-datasetextensions4.0-cil
   libmono-system-data4.0-cil libmono-system-configuration4.0-cil nginx-light postgresql
   libjs-jquery libjs-jquery-ui libjs-jquery-ui-theme-base ${EXTRA_PACKAGES:-}"
 if ! dpkg -s $packages >/dev/null 2>&1; then
@@ -18,7 +18,7 @@ cp -rL /usr/share/javascript/jquery-ui-themes/base/. src/Scripts/lib/theme
 dotnet build src/App.vbproj -nologo -v q
 dotnet build stubs/Stubs.vbproj -nologo -v q
 
-pg_ctlcluster 15 main start 2>/dev/null || true
+pg_ctlcluster 15 main start >/dev/null 2>&1 || true
 until pg_isready -q -h localhost; do sleep 1; done
 su postgres -c "psql -q -v ON_ERROR_STOP=1" <<'SQL'
 DROP DATABASE IF EXISTS doctorleave WITH (FORCE);
@@ -33,5 +33,5 @@ pkill -f fastcgi-mono-server4 || true
 sleep 1
 nohup fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:9088 >/tmp/doctorleave-mono.log 2>&1 &
 nginx -p "$root/" -c nginx/nginx.conf -e /tmp/doctorleave-nginx-error.log
-until curl -s -o /dev/null http://localhost:8080/Login.aspx; do sleep 1; done
+for i in $(seq 120); do curl -sf -o /dev/null http://localhost:8080/Login.aspx && break; sleep 1; done
 echo "Doctor Leave: http://localhost:8080/OP/DoctorLeave.aspx (sign in with any user code and hospital code H01)"
