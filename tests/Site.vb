@@ -128,13 +128,14 @@ Public Class Site
     ''' </summary>
     Public Shared Sub SetCheckAppointment(value As String)
         Dim config As String = Path.Combine(Root, "src", "web.config")
-        Dim text As String = Regex.Replace(File.ReadAllText(config), "(""CheckAppointment"" value="")\w*", "${1}" & value)
-        If text = File.ReadAllText(config) Then Return
-        Dim before As New Site
-        before.SignIn()
+        Dim before As String = File.ReadAllText(config)
+        Dim text As String = Regex.Replace(before, "(""CheckAppointment"" value="")\w*", "${1}" & value)
+        If text = before Then Return
+        Dim signedIn As New Site
+        signedIn.SignIn()
         File.WriteAllText(config, text)
         For i As Integer = 1 To 60
-            If before.Get(PagePath).StatusCode = HttpStatusCode.Found Then Return
+            If signedIn.Get(PagePath).StatusCode = HttpStatusCode.Found Then Return
             Threading.Thread.Sleep(500)
         Next
         Throw New TimeoutException("the site did not restart after web.config changed")
