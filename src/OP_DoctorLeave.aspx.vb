@@ -77,7 +77,7 @@ Partial Public Class OP_DoctorLeave
             ' A missing date clears only the grids and day labels, and keeps the chosen doctor.
             grdSession.DataSource = Nothing
             grdSession.DataBind()
-            RptPreviousLeaves.DataSource = Nothing
+            RptPreviousLeaves.DataSource = New List(Of DoctorLeaveDto) ' not Nothing: Mono's Repeater then keeps its old item count
             RptPreviousLeaves.DataBind()
             txtDay.Text = "Day From"
             txtToDay.Text = "Day To"
@@ -89,7 +89,7 @@ Partial Public Class OP_DoctorLeave
             _GenFun.RunScript(Me, "ShowError('Warning','Please select to date');", True)
             grdSession.DataSource = Nothing
             grdSession.DataBind()
-            RptPreviousLeaves.DataSource = Nothing
+            RptPreviousLeaves.DataSource = New List(Of DoctorLeaveDto) ' not Nothing: Mono's Repeater then keeps its old item count
             RptPreviousLeaves.DataBind()
             txtDay.Text = "Day From"
             txtToDay.Text = "Day To"
@@ -499,7 +499,7 @@ Partial Public Class OP_DoctorLeave
                 SetPager()
                 _GenFun.RunScript(Me, "Pagination();", True)
             Else
-                RptPreviousLeaves.DataSource = Nothing
+                RptPreviousLeaves.DataSource = New List(Of DoctorLeaveDto) ' not Nothing: Mono's Repeater then keeps its old item count
                 RptPreviousLeaves.DataBind()
             End If
         Catch ex As Exception
@@ -520,7 +520,7 @@ Partial Public Class OP_DoctorLeave
         dayTo.Value = ""
         txtToDay.Text = "Day To"
 
-        RptPreviousLeaves.DataSource = Nothing
+        RptPreviousLeaves.DataSource = New List(Of DoctorLeaveDto) ' not Nothing: Mono's Repeater then keeps its old item count
         RptPreviousLeaves.DataBind()
         txtDateFrom.Disabled = False
         txtDateTo.Disabled = False

@@ -1,10 +1,12 @@
 Imports System.Web
 Imports System.Web.Script.Serialization
 Imports System.Web.SessionState
+Imports Cylaza.Mediware.CAS.Domain
 
 ''' <summary>
 ''' The doctor picker's source, mapped to DoctorSearch.ashx in web.config: the signed-in hospital's
-''' doctors whose names hold the text typed (term), as JSON label (name) and value (code) pairs.
+''' doctors whose names hold the text typed (term), active ones only unless the hospital is central
+''' (as the save looks them up), as JSON label (name) and value (code) pairs.
 ''' </summary>
 Public Class OP_DoctorSearch
     Implements IHttpHandler, IRequiresSessionState
@@ -18,6 +20,8 @@ Public Class OP_DoctorSearch
     Public Sub ProcessRequest(context As HttpContext) Implements IHttpHandler.ProcessRequest
         Call New GenFunction().CheckSession()
         Dim criteria As New Criteria
+        Dim hospitalSetting As HospitalSettingsDto = New SettingsBLL().GetHospitalSettings()
+        If Not (hospitalSetting Is Nothing) AndAlso Not hospitalSetting.CentralHospital Then criteria.Add("Active", "=", "Y", "AND ")
         criteria.Add("DocName", "ILIKE", "%" & context.Request.QueryString("term") & "%", "")
         Dim doctors As DataTable = New DoctorBLL().RetrieveAsDt(criteria, context.Session("HoCode"))
         context.Response.ContentType = "application/json"

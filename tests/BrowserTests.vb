@@ -5,7 +5,8 @@ Imports OpenQA.Selenium.Support.UI
 
 ''' <summary>
 ''' A clerk's whole round in headless Chromium against the started site: sign in, pick the doctor
-''' and the dates, show the sessions, untick and tick them all, save and confirm the booking warning.
+''' and the dates, show the sessions, untick and tick them all, save without remarks, then with them, and confirm the
+''' booking warning.
 ''' </summary>
 Public Class BrowserTests
     Implements IDisposable
@@ -63,7 +64,11 @@ Public Class BrowserTests
         Assert.All(_driver.FindElements(By.CssSelector(".chkSubGrid")), Sub(box) Assert.False(box.Selected))
         Find(".chkMainGrid").Click()
         Assert.All(_driver.FindElements(By.CssSelector(".chkSubGrid")), Sub(box) Assert.True(box.Selected))
+        Find("#btnSave").Click()
+        Assert.Contains("Please enter remarks", Find(".ui-dialog-content").Text)
+        Find(".ui-dialog-buttonpane button").Click()
         Find("#txtRemarks").SendKeys("Conference")
+        _wait.Until(Function(d) d.FindElement(By.Id("btnSave")).Enabled)
         Find("#btnSave").Click()
 
         Assert.Contains("bookings", Find("#divconfirmation").Text)

@@ -36,10 +36,10 @@ Public Class DoctorLeaveTests
     End Sub
 
     <Fact>
-    Public Sub DoctorSearchOffersTheHospitalsDoctorsWhoseNamesHoldTheText()
+    Public Sub DoctorSearchOffersTheHospitalsActiveDoctorsWhoseNamesHoldTheText()
         Dim answer As String = _site.Get("OP/DoctorSearch.ashx?term=a").Content.ReadAsStringAsync().Result
 
-        Assert.Equal("[{""label"":""Anita Rao"",""value"":""D001""},{""label"":""Bala Krishnan"",""value"":""D002""},{""label"":""Chitra Menon"",""value"":""D003""}]", answer)
+        Assert.Equal("[{""label"":""Anita Rao"",""value"":""D001""},{""label"":""Bala Krishnan"",""value"":""D002""}]", answer)
     End Sub
 
     <Fact>
@@ -78,6 +78,12 @@ Public Class DoctorLeaveTests
 
         Assert.Equal({"09/03/2027", "1 09/03/2027 Afternoon Sick", "11/03/2027", "1 11/03/2027 Evening Seminar", "2 11/03/2027 Morning Seminar"}, _site.EarlierLeave())
         Assert.Equal(12, _site.Grid().Count)
+
+        _site.ShowSession("Bala Krishnan", "D002", "03/02/2027", "03/02/2027")
+        Assert.Empty(_site.EarlierLeave())
+        _site.Save("")
+        Assert.Equal({"Warning: Please enter remarks"}, _site.Messages())
+        Assert.Empty(_site.EarlierLeave())
     End Sub
 
     <Fact>

@@ -71,6 +71,9 @@ function pageLoad() {
         },
         focus: function () { return false; }
     }).on('input', function () { $('#hidDocCode').val(''); });
+    // Mono's HtmlControl forgets a cleared Disabled, so the markup's disabled comes back on Save after
+    // each postback: Save is enabled whenever the grid has sessions, as the code-behind means it.
+    $('#btnSave').prop('disabled', $('#grdSession .chkSubGrid').length === 0);
 }
 
 $(document).on('click', '.chkMainGrid', function () { $('.chkSubGrid').prop('checked', this.checked); });
