@@ -24,10 +24,10 @@ Partial Public Class OP_DoctorLeave
             Me.ViewState("EditMode") = "N"
         End If
 
-        ' The first grid row is put in the table header on every load, so the header keeps
-        ' rendering as a header after postbacks.
+        ' The grid's header row is put in the table header on every load, so it keeps rendering
+        ' as a header after postbacks.
         If grdSession.Rows.Count > 0 Then
-            grdSession.Rows(0).TableSection = TableRowSection.TableHeader
+            grdSession.HeaderRow.TableSection = TableRowSection.TableHeader
         End If
         ' The date pickers are set up again on every request so they work after each postback.
         _GenFun.RunScript(Me, "dtpicker();", True)
@@ -184,9 +184,10 @@ Partial Public Class OP_DoctorLeave
                             ' leave row already exists for that day and session. In create mode
                             ' every session starts ticked.
                             If Ed.Trim.Length > 0 Then
-                                txtRemarks.Value = dtDocLEav.Rows(0)("DOC_REMARKS").ToString.Trim
+                                drses("Status") = False
                                 If IsNothing(dtDocLEav) = False Then
                                     If dtDocLEav.Rows.Count > 0 Then
+                                        txtRemarks.Value = dtDocLEav.Rows(0)("DOC_REMARKS").ToString.Trim
                                         btnSave.Disabled = False
                                         ' The match is on the current day being generated and the
                                         ' session code.

@@ -72,11 +72,11 @@ Public Class DoctorLeaveTests
     <Fact>
     Public Sub ShowSessionListsEarlierLeaveByDate()
         Site.Sql("INSERT INTO doctor_leave VALUES ('D001', 'S3', 'H01', '2027-03-11', 'Seminar', 'clerk'), ('D001', 'S1', 'H01', '2027-03-11', 'Seminar', 'clerk'), " &
-                 "('D001', 'S2', 'H01', '2027-03-09', 'Sick', 'clerk'), ('D001', 'S1', 'H01', '2027-03-13', 'Later', 'clerk'), ('D002', 'S1', 'H01', '2027-03-11', 'Other doctor', 'clerk')")
+                 "('D001', 'S2', 'H01', '2027-03-09', 'Flu, won''t be in <3 days', 'clerk'), ('D001', 'S1', 'H01', '2027-03-13', 'Later', 'clerk'), ('D002', 'S1', 'H01', '2027-03-11', 'Other doctor', 'clerk')")
 
         _site.ShowSession("Anita Rao", "D001", "09/03/2027", "12/03/2027")
 
-        Assert.Equal({"09/03/2027", "1 09/03/2027 Afternoon Sick", "11/03/2027", "1 11/03/2027 Evening Seminar", "2 11/03/2027 Morning Seminar"}, _site.EarlierLeave())
+        Assert.Equal({"09/03/2027", "1 09/03/2027 Afternoon Flu, won't be in <3 days", "11/03/2027", "1 11/03/2027 Evening Seminar", "2 11/03/2027 Morning Seminar"}, _site.EarlierLeave())
         Assert.Equal(12, _site.Grid().Count)
 
         _site.ShowSession("Bala Krishnan", "D002", "03/02/2027", "03/02/2027")
@@ -111,6 +111,7 @@ Public Class DoctorLeaveTests
 
         _site.Save("")
         Assert.Equal({"Warning: Please enter remarks"}, _site.Messages())
+        Assert.DoesNotContain("chkSalect", Regex.Match(_site.Html, "<thead>.*?</thead>", RegexOptions.Singleline).Value)
         _site.Save("Conference", "grdSession$ctl02$chkSalect", Nothing, "grdSession$ctl03$chkSalect", Nothing, "grdSession$ctl04$chkSalect", Nothing)
         Assert.Equal({"Warning: Please select any consulting session"}, _site.Messages())
         _site.Save("Conference", "txtDocname", "")

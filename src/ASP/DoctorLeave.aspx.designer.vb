@@ -574,8 +574,8 @@ Namespace ASP
             lit.SetDataBoundString(0, Convert.ToString(item.ItemIndex + 1, CultureInfo.CurrentCulture))
             lit.SetDataBoundString(1, Convert.ToString(New GenFunction().GetDateString(CDate(item.DataItem("SH_DATE")), "dd/MM/yyyy"), CultureInfo.CurrentCulture))
             lit.SetDataBoundString(2, Convert.ToString(item.DataItem("CS_DESC"), CultureInfo.CurrentCulture))
-            lit.SetDataBoundString(3, Convert.ToString(item.DataItem("REMARKS"), CultureInfo.CurrentCulture))
-            lit.SetDataBoundString(4, Convert.ToString(item.DataItem("REMARKS"), CultureInfo.CurrentCulture))
+            lit.SetDataBoundString(3, System.Web.HttpUtility.HtmlEncode(Convert.ToString(item.DataItem("REMARKS"), CultureInfo.CurrentCulture)))
+            lit.SetDataBoundString(4, System.Web.HttpUtility.HtmlEncode(Convert.ToString(item.DataItem("REMARKS"), CultureInfo.CurrentCulture)))
         End Sub
 
         <DebuggerNonUserCode()>

@@ -146,8 +146,8 @@
                                                                                 <td>
                                                                                     <%# Convert.ToString(Container.DataItem("CS_DESC"))%>
                                                                                 </td>
-                                                                                <td style="max-width: 150px;white-space: nowrap;overflow: hidden;text-overflow: ellipsis;" title='<%# Convert.ToString(Container.DataItem("REMARKS"))%>'>
-                                                                                    <%# Convert.ToString(Container.DataItem("REMARKS"))%>
+                                                                                <td style="max-width: 150px;white-space: nowrap;overflow: hidden;text-overflow: ellipsis;" title='<%# HttpUtility.HtmlEncode(Convert.ToString(Container.DataItem("REMARKS")))%>'>
+                                                                                    <%# HttpUtility.HtmlEncode(Convert.ToString(Container.DataItem("REMARKS")))%>
                                                                                 </td>
                                                                             </tr>
                                                                         </ItemTemplate>
