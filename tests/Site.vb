@@ -99,8 +99,9 @@ Public Class Site
     ''' <summary>The earlier leave as listed: a line for each date, then its sessions and remarks (as a browser reads them).</summary>
     Public Function EarlierLeave() As List(Of String)
         Return (From m As Match In Regex.Matches(Html, "margin-top: -4px;"">\s*(\S+)|width:20px;"">\s*(\d+)\s*</td>\s*<td>\s*(\S+)\s*</td>\s*<td>\s*([^<]*?)\s*</td>\s*<td[^>]*title='([^'<>]*)'>\s*([^<]*?)\s*</td>")
-                Where m.Groups(1).Success OrElse WebUtility.HtmlDecode(m.Groups(5).Value) = WebUtility.HtmlDecode(m.Groups(6).Value)
-                Select If(m.Groups(1).Success, m.Groups(1).Value, String.Join(" ", m.Groups(2).Value, m.Groups(3).Value, m.Groups(4).Value, WebUtility.HtmlDecode(m.Groups(6).Value)))).ToList()
+                Let remarks = WebUtility.HtmlDecode(m.Groups(6).Value)
+                Where m.Groups(1).Success OrElse WebUtility.HtmlDecode(m.Groups(5).Value) = remarks
+                Select If(m.Groups(1).Success, m.Groups(1).Value, String.Join(" ", m.Groups(2).Value, m.Groups(3).Value, m.Groups(4).Value, remarks))).ToList()
     End Function
 
     Public Shared Function Database() As NpgsqlConnection
