@@ -25,9 +25,10 @@ Partial Public Class OP_DoctorLeave
         End If
 
         ' The grid's header row is put in the table header on every load, so it keeps rendering
-        ' as a header after postbacks.
+        ' as a header after postbacks, and the client pager is set up again on the re-rendered rows.
         If grdSession.Rows.Count > 0 Then
             grdSession.HeaderRow.TableSection = TableRowSection.TableHeader
+            _GenFun.RunScript(Me, "Pagination();", True)
         End If
         ' The date pickers are set up again on every request so they work after each postback.
         _GenFun.RunScript(Me, "dtpicker();", True)

@@ -112,6 +112,7 @@ Public Class DoctorLeaveTests
         _site.Save("")
         Assert.Equal({"Warning: Please enter remarks"}, _site.Messages())
         Assert.DoesNotContain("chkSalect", Regex.Match(_site.Html, "<thead>.*?</thead>", RegexOptions.Singleline).Value)
+        Assert.Contains("Pagination();", _site.Scripts())
         _site.Save("Conference", "grdSession$ctl02$chkSalect", Nothing, "grdSession$ctl03$chkSalect", Nothing, "grdSession$ctl04$chkSalect", Nothing)
         Assert.Equal({"Warning: Please select any consulting session"}, _site.Messages())
         _site.Save("Conference", "txtDocname", "")
