@@ -100,10 +100,10 @@ Partial Public Class OP_DoctorLeave
         End If
 
         ShowMessage("", True)
-        BindShesule("")
+        BindSchedule("")
 
     End Sub
-    Private Function BindShesule(Optional ByVal Ed As String = "") As Boolean
+    Private Function BindSchedule(Optional ByVal Ed As String = "") As Boolean
 
         Dim oOPBLL As New OutPatientBLL
         Dim dtsession As New DataTable
@@ -651,7 +651,7 @@ Partial Public Class OP_DoctorLeave
                 txtDateTo.Disabled = True
                 txtDocname.Disabled = True
                 Me.ViewState("EditMode") = "Y"
-                BindShesule("ED")
+                BindSchedule("ED")
 
             End If
         Catch ex As Exception
