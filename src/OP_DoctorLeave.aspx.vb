@@ -108,7 +108,7 @@ Partial Public Class OP_DoctorLeave
         Dim oOPBLL As New OutPatientBLL
         Dim dtsession As New DataTable
         Dim dtDateSes As New DataTable
-        Dim dtDocLEav As New DataTable
+        Dim dtDocLeave As New DataTable
         Dim dateFrom As Date
         Dim dateTo As Date
         Dim Days As Long
@@ -159,7 +159,7 @@ Partial Public Class OP_DoctorLeave
 
             'get from the DB
             dtsession = oOPBLL.getDocSession("")
-            dtDocLEav = oOPBLL.GetDocLeaveASDT(hidDocCode.Value.Trim(), dateFrom, dateTo, Session("HoCode").ToString().Trim())
+            dtDocLeave = oOPBLL.GetDocLeaveASDT(hidDocCode.Value.Trim(), dateFrom, dateTo, Session("HoCode").ToString().Trim())
             If IsNothing(dtsession) = False Then
 
                 If dtsession.Rows.Count > 0 Then
@@ -186,13 +186,13 @@ Partial Public Class OP_DoctorLeave
                             ' every session starts ticked.
                             If Ed.Trim.Length > 0 Then
                                 drses("Status") = False
-                                If IsNothing(dtDocLEav) = False Then
-                                    If dtDocLEav.Rows.Count > 0 Then
-                                        txtRemarks.Value = dtDocLEav.Rows(0)("DOC_REMARKS").ToString.Trim
+                                If IsNothing(dtDocLeave) = False Then
+                                    If dtDocLeave.Rows.Count > 0 Then
+                                        txtRemarks.Value = dtDocLeave.Rows(0)("DOC_REMARKS").ToString.Trim
                                         btnSave.Disabled = False
                                         ' The match is on the current day being generated and the
                                         ' session code.
-                                        If dtDocLEav.Select("[DO_DATE]='" & dateFrom & "' and [CS_CODE]='" + dtsession.Rows(i)("CS_CODE").ToString.Trim + "'").Count > 0 Then
+                                        If dtDocLeave.Select("[DO_DATE]='" & dateFrom & "' and [CS_CODE]='" + dtsession.Rows(i)("CS_CODE").ToString.Trim + "'").Count > 0 Then
                                             drses("Status") = True
                                         Else
                                             drses("Status") = False
@@ -253,7 +253,7 @@ Partial Public Class OP_DoctorLeave
         Dim oOPBLL As New OutPatientBLL
         Dim objList As New List(Of DoctorLeaveDto)
         Dim dateAppDate As Date
-        Dim dtViewstate As New DataTable
+        Dim dtDocLeave As New DataTable
         Dim IsCreate As Boolean
         Dim savesession As Integer = 0
         Dim Criteria As New Cylaza.Mediware.CAS.Core.Criteria
@@ -286,7 +286,7 @@ Partial Public Class OP_DoctorLeave
             End If
             ' Checking the Existing Leaves
 
-            dtViewstate = oOPBLL.GetDocLeaveASDT(hidDocCode.Value.Trim(), dateFrom, dateTo, Session("HoCode").ToString().Trim())
+            dtDocLeave = oOPBLL.GetDocLeaveASDT(hidDocCode.Value.Trim(), dateFrom, dateTo, Session("HoCode").ToString().Trim())
 
             ' Checking the Not in Appoiment -
 
@@ -335,7 +335,7 @@ Partial Public Class OP_DoctorLeave
                 ' is saved and the "already leave" warning is shown instead.
                 If CType(gr.FindControl("chkSalect"), HtmlInputCheckBox).Checked Then
                     objdr.CheckAppointment = "Y"
-                    If dtViewstate.Select("[DO_CODE]='" + hidDocCode.Value + "' and [CS_CODE]='" + CType(gr.FindControl("hidSessionID"), HtmlInputHidden).Value.Trim + "' and [DOC_MHCODE]='" + Session("HoCode").ToString.Trim + "' and [DO_DATE]='" & dateAppDate & "'").Count > 0 Then
+                    If dtDocLeave.Select("[DO_CODE]='" + hidDocCode.Value + "' and [CS_CODE]='" + CType(gr.FindControl("hidSessionID"), HtmlInputHidden).Value.Trim + "' and [DOC_MHCODE]='" + Session("HoCode").ToString.Trim + "' and [DO_DATE]='" & dateAppDate & "'").Count > 0 Then
                         objdr.CREATE_STATUS = "U"c
                     Else
                         objdr.CREATE_STATUS = "C"c
