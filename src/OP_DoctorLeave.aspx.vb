@@ -486,17 +486,17 @@ Partial Public Class OP_DoctorLeave
                 ViewState("Datas") = dtPrevLeave
 
 
-                Dim objList1 As New List(Of DoctorLeaveDto)
+                Dim objDateList As New List(Of DoctorLeaveDto)
                 ' The outer repeater gets one item per distinct leave date. The sessions for each
                 ' date are bound per item in ItemDataBound.
-                Dim resulDate = (From q In objList Select q.SH_DATE Distinct).ToList()
+                Dim leaveDates = (From q In objList Select q.SH_DATE Distinct).ToList()
                 Dim objPrevLeave As DoctorLeaveDto
-                For Each datee In resulDate
+                For Each leaveDate In leaveDates
                     objPrevLeave = New DoctorLeaveDto
-                    objPrevLeave.SH_DATE = datee
-                    objList1.Add(objPrevLeave)
+                    objPrevLeave.SH_DATE = leaveDate
+                    objDateList.Add(objPrevLeave)
                 Next
-                RptPreviousLeaves.DataSource = objList1
+                RptPreviousLeaves.DataSource = objDateList
                 RptPreviousLeaves.DataBind()
                 SetPager()
                 _GenFun.RunScript(Me, "Pagination();", True)
@@ -669,7 +669,7 @@ Partial Public Class OP_DoctorLeave
 
             If (e.Item.ItemType = ListItemType.Item) Or (e.Item.ItemType = ListItemType.AlternatingItem) Then
 
-                Dim Dt As String = CType(e.Item.FindControl("hidLeaveDate"), HtmlInputHidden).Value
+                Dim leaveDate As String = CType(e.Item.FindControl("hidLeaveDate"), HtmlInputHidden).Value
 
 
                 Dim rptSes As New Repeater
@@ -678,7 +678,7 @@ Partial Public Class OP_DoctorLeave
 
                 ' Rows are matched as strings against the date held in hidLeaveDate and sorted by
                 ' session description.
-                Dim dr() As DataRow = dtL.Select("[SH_DATE]='" + Dt + "'", "[CS_DESC]")
+                Dim dr() As DataRow = dtL.Select("[SH_DATE]='" + leaveDate + "'", "[CS_DESC]")
                 ' CopyToDataTable throws on an empty row set, so the nested repeater is bound only
                 ' when the date has rows.
                 If dr.Count > 0 Then
