@@ -626,8 +626,7 @@ Partial Public Class OP_DoctorLeave
 
 
             If e.CommandName = "E" Then
-                Dim obj As Object = e.CommandArgument
-                If Not _GenFun.ConvertToDate(obj.Trim(), dateAppDate, "dd/MM/yyyy") Then
+                If Not _GenFun.ConvertToDate(e.CommandArgument.ToString().Trim(), dateAppDate, "dd/MM/yyyy") Then
                     _GenFun.RunScript(Me, "ShowError('Warning','Invalid  date from previous leave')", True)
 
                     ' Throwing after the warning skips loading the form and sends the bad date to
@@ -672,8 +671,7 @@ Partial Public Class OP_DoctorLeave
                 Dim leaveDate As String = CType(e.Item.FindControl("hidLeaveDate"), HtmlInputHidden).Value
 
 
-                Dim rptSes As New Repeater
-                rptSes = CType(e.Item.FindControl("RptSession"), Repeater)
+                Dim rptSes As Repeater = CType(e.Item.FindControl("RptSession"), Repeater)
 
 
                 ' Rows are matched as strings against the date held in hidLeaveDate and sorted by
