@@ -232,7 +232,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control12(ByVal sender As Object, ByVal e As EventArgs)
             Dim lbl As Label = DirectCast(sender, Label)
-            Dim container As IDataItemContainer = DirectCast(lbl.BindingContainer, IDataItemContainer)
             lbl.Text = Convert.ToString(Me.Eval("DO_DATE", "{0:dd/MM/yyyy}"), CultureInfo.CurrentCulture)
         End Sub
 
@@ -249,7 +248,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control13(ByVal sender As Object, ByVal e As EventArgs)
             Dim hidden As HtmlInputHidden = DirectCast(sender, HtmlInputHidden)
-            Dim container As IDataItemContainer = DirectCast(hidden.BindingContainer, IDataItemContainer)
             If Me.Page.GetDataItem() IsNot Nothing Then
                 hidden.Value = Convert.ToString(Me.Eval("CS_CODE"), CultureInfo.CurrentCulture)
             End If
@@ -298,7 +296,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control16(ByVal sender As Object, ByVal e As EventArgs)
             Dim lbl As Label = DirectCast(sender, Label)
-            Dim container As IDataItemContainer = DirectCast(lbl.BindingContainer, IDataItemContainer)
             If Me.Page.GetDataItem() IsNot Nothing Then
                 lbl.Text = Convert.ToString(Me.Eval("CSC_DESC"), CultureInfo.CurrentCulture)
             End If
@@ -368,7 +365,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control21(ByVal sender As Object, ByVal e As EventArgs)
             Dim chk As HtmlInputCheckBox = DirectCast(sender, HtmlInputCheckBox)
-            Dim container As IDataItemContainer = DirectCast(chk.BindingContainer, IDataItemContainer)
             If Me.Page.GetDataItem() IsNot Nothing Then
                 chk.Checked = CBool(Me.Eval("Status"))
             End If
@@ -506,7 +502,6 @@ Namespace ASP
 
         Public Sub __DataBind__control26(ByVal sender As Object, ByVal e As EventArgs)
             Dim lit As DataBoundLiteralControl = DirectCast(sender, DataBoundLiteralControl)
-            Dim item As RepeaterItem = DirectCast(lit.BindingContainer, RepeaterItem)
             lit.SetDataBoundString(0, Convert.ToString(New GenFunction().GetDateString(CDate(Me.Eval("SH_DATE")), "dd/MM/yyyy"), CultureInfo.CurrentCulture))
         End Sub
 
@@ -523,7 +518,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control27(ByVal sender As Object, ByVal e As EventArgs)
             Dim hidden As HtmlInputHidden = DirectCast(sender, HtmlInputHidden)
-            Dim item As RepeaterItem = DirectCast(hidden.BindingContainer, RepeaterItem)
             hidden.Value = Convert.ToString(Me.Eval("SH_DATE"), CultureInfo.CurrentCulture)
         End Sub
 
@@ -544,7 +538,6 @@ Namespace ASP
 
         Public Sub __DataBinding__control28(ByVal sender As Object, ByVal e As EventArgs)
             Dim btn As ImageButton = DirectCast(sender, ImageButton)
-            Dim item As RepeaterItem = DirectCast(btn.BindingContainer, RepeaterItem)
             btn.CommandArgument = Convert.ToString(Me.Eval("SH_DATE", "{0:dd/MM/yyyy}").ToString(), CultureInfo.CurrentCulture)
         End Sub
 
